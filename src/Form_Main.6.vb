@@ -39,7 +39,7 @@ Partial Public Class Form_Main
             If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
                 ' Mid counts from 1 and LastIndexOf from 0, so +2 starts just after the last
                 ' backslash. For "C:\a\b.exe", LastIndexOf gives 4 and Mid from 6 returns "b.exe".
-                Selectedapp = Mid(OpenFileDialog1.FileName, (OpenFileDialog1.FileName.LastIndexOf("\") + 2))
+                Selectedapp = Mid(OpenFileDialog1.FileName, (OpenFileDialog1.FileName.LastIndexOf(IO.Path.DirectorySeparatorChar) + 2))
                 If Selectedapp = "britevan.exe" Or Selectedapp = "BriteVan.exe" Then
                     MsgBox("Ce nom de fichier (britevan.exe) est interdit.", MsgBoxStyle.Exclamation, "Erreur")
                     Exit Sub
@@ -483,7 +483,7 @@ Partial Public Class Form_Main
         AppPath = Application.StartupPath
         ' This drops the last folder of the startup path and keeps a trailing backslash.
         ' "C:\Prog\bin" becomes "C:\Prog\".
-        AppPath = AppPath.Substring(0, AppPath.LastIndexOf("\")) & "\"
+        AppPath = AppPath.Substring(0, AppPath.LastIndexOf(IO.Path.DirectorySeparatorChar)) & "\"
         AppPath.Substring(0, AppPath.LastIndexOf("\"))
 
         AutoLogin = Form_Login.Infos(1).ToString

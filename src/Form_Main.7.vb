@@ -9,21 +9,7 @@ Imports Microsoft.Win32
 Partial Public Class Form_Main
     Inherits System.Windows.Forms.Form
 
-    Public Delegate Sub ChangeStateCallback(ByVal StateNB As Integer)
-
-    Public Delegate Sub AddDebugCallback(ByVal Debugtxt As String)
-
     Public Delegate Sub WebResponseCallback(ByVal webNB As Integer, ByVal webInfos As String)
-
-    Public Delegate Sub CreateErrorCallback(ByVal ErrorNB As Integer, ByVal AddInfos As String)
-
-    Public Delegate Sub EndVPNCallback()
-
-    Public Delegate Sub VerifConnectCallback()
-
-    Public Delegate Sub ChangeTrayStateCallback(ByVal StateNB As Integer)
-
-    Public Delegate Sub SecurityDecoCallback()
 
     Public Class Panel_VB
         Inherits Panel
