@@ -121,7 +121,7 @@ Partial Public Class Form_Main
                 Using wc As New WebClient()
                     AddHandler wc.DownloadProgressChanged, AddressOf DownloadUpdateProgress
                     AddHandler wc.DownloadFileCompleted, AddressOf DownloadUpdateEnded
-                    wc.DownloadFileAsync(New Uri("https://dl.securetunnel.example/BriteVan.exe"), AppPath + "BriteVan.exe")
+                    wc.DownloadFileAsync(New Uri(My.Settings.UpdateUrl & "BriteVan.exe"), AppPath + "BriteVan.exe")
                 End Using
             End If
         Catch ex As Exception

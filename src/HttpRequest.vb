@@ -86,9 +86,9 @@ Public Class HttpRequest
             Dim completeURL As String = ""
             Dim rndnb As New Random
             If TryNB = 2 Then
-                completeURL = "https://soft.appservice.example/" & url & "&dum=" & rndnb.Next(1, 3)
+                completeURL = My.Settings.ApiUrlBackup & url & "&dum=" & rndnb.Next(1, 3)
             Else
-                completeURL = "https://soft2.appservice.example/" & url & "&dum=" & rndnb.Next(1, 3)
+                completeURL = My.Settings.ApiUrl & url & "&dum=" & rndnb.Next(1, 3)
             End If
 
             Dim request As WebRequest = WebRequest.Create(completeURL)
