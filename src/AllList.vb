@@ -94,3 +94,12 @@ Module AllList
     Public Defaut_server1 As String = "{""LongName"":""Pays-bas"",""DetailName"":null,""Country_ISO"":""nl"",""TypeChoice"":""Country"",""OriginID"":0,""IP"":null}"
     Public Defaut_server2 As String = "{""LongName"":""Luxembourg"",""DetailName"":null,""Country_ISO"":""lu"",""TypeChoice"":""Country"",""OriginID"":0,""IP"":null}"
 End Module
+
+''' <summary>
+''' Outside the module because Form_Error exposes a public list of it.
+''' </summary>
+Public Class AllErrors
+    Public Property Error_Title As String
+    Public Property Error_Description As String
+    Public Property Error_Resolv As String
+End Class

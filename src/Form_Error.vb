@@ -135,6 +135,7 @@ Public Class Form_Error
     End Sub
 
     Private Sub btn_goaccount_Click(sender As Object, e As EventArgs) Handles btn_goaccount.Click
+        OpenWebsite("https://www.securetunnel.example/panel/")
     End Sub
 
 

@@ -100,7 +100,7 @@ Partial Public Class Form_Main
             strs = Split(Registry.GetValue("HKEY_CURRENT_USER\Software\BriteVan\config", "exceptions", ""), "@")
             Dim s As Integer
             For s = 0 To UBound(strs, 1)
-                ExtraExceptIps += " --route " + strs(s) + " 255.255.255.0 net_gateway "
+                ExtraExceptIps += vbNewLine + "route " + strs(s) + " 255.255.255.0 net_gateway"
                 lstexceptips.Items.Add(strs(s))
             Next s
         End If
