@@ -184,7 +184,7 @@ Namespace XRails
                 T.SetBounds(x, (Height - T.Height) \ 2, Width - x - 8, T.Height)
             End If
             ' The label starts just right of the caret so the caret stays visible.
-            W.SetBounds(T.Left + 2, T.Top, T.Width - 2, T.Height)
+            W.SetBounds(T.Left + 2, 1, T.Width - 2, Height - 2)
             W.Visible = T.Text = ""
         End Sub
 
