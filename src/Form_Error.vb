@@ -98,7 +98,7 @@ Public Class Form_Error
         Me.lbl_title.Text = Title
         Me.txt_description.Text = Description
         Me.txt_resolv.Text = Resolv
-        Form_Error.ActiveForm.Text = Title
+        Me.Text = Title
     End Sub
 
     ''' <summary>
@@ -109,7 +109,7 @@ Public Class Form_Error
         Me.lbl_title.Text = Errors.Item(nb).Error_Title
         Me.txt_description.Text = Errors.Item(nb).Error_Description
         Me.txt_resolv.Text = Errors.Item(nb).Error_Resolv
-        Form_Error.ActiveForm.Text = Errors.Item(nb).Error_Title
+        Me.Text = Errors.Item(nb).Error_Title
         If nb = 0 Or nb = 2 Or nb = 3 Or nb = 1 Then
             Me.btn_goaccount.Visible = True
         ElseIf nb = 4 Or nb = 6 Then
