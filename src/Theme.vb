@@ -116,68 +116,11 @@ Namespace Theme
     End Class
 
     ''' <summary>
-    ''' An on/off switch. CheckedChanged is raised on every change of Checked, by a click or by
-    ''' code; setting the value it already has raises nothing. With EnabledCalc False it is drawn
-    ''' grey and ignores clicks.
+    ''' What the switch, the check box and the radio button share: Checked raises CheckedChanged on
+    ''' every change, by a click or by code (setting the value it already has raises nothing);
+    ''' with EnabledCalc False the control is drawn grey and ignores clicks; Bold draws the text bold.
     ''' </summary>
-    Public Class AirFoxOnOffBox
-        Inherits Control
-        Public Event CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
-        Private _Checked As Boolean
-        Private _EnabledCalc As Boolean = True
-        Public Property Checked As Boolean
-            Get
-                Return _Checked
-            End Get
-            Set(ByVal value As Boolean)
-                If value = _Checked Then Return
-                _Checked = value
-                Invalidate()
-                RaiseEvent CheckedChanged(Me, EventArgs.Empty)
-            End Set
-        End Property
-        Public Property EnabledCalc As Boolean
-            Get
-                Return _EnabledCalc
-            End Get
-            Set(ByVal value As Boolean)
-                _EnabledCalc = value
-                Invalidate()
-            End Set
-        End Property
-
-        Public Sub New()
-            SetStyle(ControlStyles.UserPaint Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.ResizeRedraw Or ControlStyles.SupportsTransparentBackColor, True)
-            SetStyle(ControlStyles.StandardDoubleClick, False)
-            Size = New Size(50, 24)
-        End Sub
-
-        Protected Overrides Sub OnClick(ByVal e As EventArgs)
-            If _EnabledCalc Then Checked = Not _Checked
-            MyBase.OnClick(e)
-        End Sub
-
-        Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
-            Dim g = e.Graphics
-            g.SmoothingMode = SmoothingMode.AntiAlias
-            Dim h = Math.Min(Height, Width \ 2) - 2
-            Dim r = New Rectangle(1, (Height - h) \ 2, Math.Min(Width - 2, h * 2), h)
-            Dim back = If(Not _EnabledCalc, Color.FromArgb(225, 225, 225), If(_Checked, Color.FromArgb(151, 193, 144), Color.FromArgb(190, 190, 190)))
-            Using path As New GraphicsPath, b As New SolidBrush(back), k As New SolidBrush(If(_EnabledCalc, Color.White, Color.FromArgb(245, 245, 245)))
-                path.AddArc(r.X, r.Y, h, h, 90, 180)
-                path.AddArc(r.Right - h, r.Y, h, h, 270, 180)
-                path.CloseFigure()
-                g.FillPath(b, path)
-                g.FillEllipse(k, If(_Checked, r.Right - h + 3, r.X + 3), r.Y + 3, h - 6, h - 6)
-            End Using
-        End Sub
-    End Class
-
-    ''' <summary>
-    ''' A check box drawn as a square and its Text (bold when Bold is set). CheckedChanged and
-    ''' EnabledCalc work as for AirFoxOnOffBox. White text on a light background is drawn dark.
-    ''' </summary>
-    Public Class AirFoxCheckBox
+    Public MustInherit Class AirFoxToggle
         Inherits Control
         Public Event CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
         Private _Checked As Boolean
@@ -224,21 +167,18 @@ Namespace Theme
         End Sub
 
         Protected Overrides Sub OnClick(ByVal e As EventArgs)
-            If _EnabledCalc Then Checked = Not _Checked
+            If _EnabledCalc Then Toggle()
             MyBase.OnClick(e)
         End Sub
 
-        Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
-            Dim g = e.Graphics
-            g.SmoothingMode = SmoothingMode.AntiAlias
-            Dim box = New Rectangle(1, (Height - 16) \ 2, 15, 15)
-            Dim accent = If(_EnabledCalc, Color.FromArgb(151, 193, 144), Color.FromArgb(200, 200, 200))
-            Using b As New SolidBrush(If(_Checked, accent, Color.White)), p As New Pen(If(_Checked, accent, Color.FromArgb(170, 170, 170))), w As New Pen(Color.White, 2)
-                g.FillRectangle(b, box)
-                g.DrawRectangle(p, box)
-                If _Checked Then g.DrawLines(w, {New Point(box.X + 3, box.Y + 8), New Point(box.X + 6, box.Y + 11), New Point(box.X + 12, box.Y + 4)})
-            End Using
-            Dim fore = If(Not _EnabledCalc, Color.Gray, If(ForeColor.GetBrightness() > 0.8 And BackColor.GetBrightness() > 0.8, Color.FromArgb(64, 64, 64), ForeColor))
+        Protected Overridable Sub Toggle()
+            Checked = Not _Checked
+        End Sub
+
+        ''' <summary>
+        ''' Draws the Text right of the 22-pixel mark, bold when Bold is set.
+        ''' </summary>
+        Protected Sub DrawText(ByVal g As Graphics, ByVal fore As Color)
             Using f As New Font(Font, If(_Bold, FontStyle.Bold, FontStyle.Regular))
                 TextRenderer.DrawText(g, Text, f, New Rectangle(22, 0, Width - 22, Height), fore, TextFormatFlags.VerticalCenter Or TextFormatFlags.Left)
             End Using
@@ -246,75 +186,71 @@ Namespace Theme
     End Class
 
     ''' <summary>
-    ''' A radio button drawn as a circle and its Text; a click checks it and clears the other
-    ''' AirFoxRadioButtons of the same parent.
+    ''' An on/off switch, drawn green when on.
     ''' </summary>
-    Public Class AirFoxRadioButton
-        Inherits Control
-        Private _Checked As Boolean
-        Private _EnabledCalc As Boolean = True
-        Private _Bold As Boolean
-        Public Property Checked As Boolean
-            Get
-                Return _Checked
-            End Get
-            Set(ByVal value As Boolean)
-                _Checked = value
-                Invalidate()
-            End Set
-        End Property
-        Public Property EnabledCalc As Boolean
-            Get
-                Return _EnabledCalc
-            End Get
-            Set(ByVal value As Boolean)
-                _EnabledCalc = value
-                Invalidate()
-            End Set
-        End Property
-        Public Property Bold As Boolean
-            Get
-                Return _Bold
-            End Get
-            Set(ByVal value As Boolean)
-                _Bold = value
-                Invalidate()
-            End Set
-        End Property
+    Public Class AirFoxOnOffBox
+        Inherits AirFoxToggle
 
         Public Sub New()
-            SetStyle(ControlStyles.UserPaint Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.ResizeRedraw Or ControlStyles.SupportsTransparentBackColor, True)
+            Size = New Size(50, 24)
         End Sub
 
-        Protected Overrides Sub OnTextChanged(ByVal e As EventArgs)
-            MyBase.OnTextChanged(e)
-            Invalidate()
+        Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
+            Dim g = e.Graphics
+            g.SmoothingMode = SmoothingMode.AntiAlias
+            Dim h = Math.Min(Height, Width \ 2) - 2
+            Dim r = New Rectangle(1, (Height - h) \ 2, Math.Min(Width - 2, h * 2), h)
+            Dim back = If(Not EnabledCalc, Color.FromArgb(225, 225, 225), If(Checked, Color.FromArgb(151, 193, 144), Color.FromArgb(190, 190, 190)))
+            Using path As New GraphicsPath, b As New SolidBrush(back), k As New SolidBrush(If(EnabledCalc, Color.White, Color.FromArgb(245, 245, 245)))
+                path.AddArc(r.X, r.Y, h, h, 90, 180)
+                path.AddArc(r.Right - h, r.Y, h, h, 270, 180)
+                path.CloseFigure()
+                g.FillPath(b, path)
+                g.FillEllipse(k, If(Checked, r.Right - h + 3, r.X + 3), r.Y + 3, h - 6, h - 6)
+            End Using
         End Sub
+    End Class
 
-        Protected Overrides Sub OnClick(ByVal e As EventArgs)
-            If _EnabledCalc Then
-                If Parent IsNot Nothing Then
-                    For Each c In Parent.Controls.OfType(Of AirFoxRadioButton)()
-                        If c IsNot Me Then c.Checked = False
-                    Next
-                End If
-                Checked = True
-            End If
-            MyBase.OnClick(e)
+    ''' <summary>
+    ''' A check box drawn as a square and its Text. White text on a light background is drawn dark.
+    ''' </summary>
+    Public Class AirFoxCheckBox
+        Inherits AirFoxToggle
+
+        Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
+            Dim g = e.Graphics
+            g.SmoothingMode = SmoothingMode.AntiAlias
+            Dim box = New Rectangle(1, (Height - 16) \ 2, 15, 15)
+            Dim accent = If(EnabledCalc, Color.FromArgb(151, 193, 144), Color.FromArgb(200, 200, 200))
+            Using b As New SolidBrush(If(Checked, accent, Color.White)), p As New Pen(If(Checked, accent, Color.FromArgb(170, 170, 170))), w As New Pen(Color.White, 2)
+                g.FillRectangle(b, box)
+                g.DrawRectangle(p, box)
+                If Checked Then g.DrawLines(w, {New Point(box.X + 3, box.Y + 8), New Point(box.X + 6, box.Y + 11), New Point(box.X + 12, box.Y + 4)})
+            End Using
+            DrawText(g, If(Not EnabledCalc, Color.Gray, If(ForeColor.GetBrightness() > 0.8 And BackColor.GetBrightness() > 0.8, Color.FromArgb(64, 64, 64), ForeColor)))
+        End Sub
+    End Class
+
+    ''' <summary>
+    ''' A radio button drawn as a circle and its Text; a click checks it.
+    ''' </summary>
+    Public Class AirFoxRadioButton
+        Inherits AirFoxToggle
+
+        Protected Overrides Sub Toggle()
+            Checked = True
         End Sub
 
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
             Dim g = e.Graphics
             g.SmoothingMode = SmoothingMode.AntiAlias
             Dim box = New Rectangle(1, (Height - 16) \ 2, 15, 15)
-            Dim accent = If(_EnabledCalc, Color.FromArgb(151, 193, 144), Color.FromArgb(200, 200, 200))
-            Using b As New SolidBrush(accent), p As New Pen(If(_Checked, accent, Color.FromArgb(170, 170, 170)), 2)
+            Dim accent = If(EnabledCalc, Color.FromArgb(151, 193, 144), Color.FromArgb(200, 200, 200))
+            Using b As New SolidBrush(accent), p As New Pen(If(Checked, accent, Color.FromArgb(170, 170, 170)), 2)
                 g.DrawEllipse(p, box)
-                If _Checked Then g.FillEllipse(b, box.X + 4, box.Y + 4, 8, 8)
+                If Checked Then g.FillEllipse(b, box.X + 4, box.Y + 4, 8, 8)
             End Using
-            Using f As New Font(Font, If(_Bold, FontStyle.Bold, FontStyle.Regular))
-                TextRenderer.DrawText(g, Text, f, New Rectangle(22, 0, Width - 22, Height), If(_EnabledCalc, ForeColor, Color.Gray), TextFormatFlags.VerticalCenter Or TextFormatFlags.Left)
-            End Using
+            DrawText(g, If(EnabledCalc, ForeColor, Color.Gray))
         End Sub
     End Class
 End Namespace
