@@ -43,8 +43,8 @@ Public Class Form_Login
             End If
             btnconnect.Enabled = False
             btnconnect.Visible = False
+            Login()
         End If
-        Login()
     End Sub
 
     Private Sub Form_Login_Load(sender As Object, e As EventArgs) Handles MyBase.Load
