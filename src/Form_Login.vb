@@ -30,7 +30,7 @@ Public Class Form_Login
             RBAutomatic.Checked = True
             btnconnect.PerformClick()
         End If
-        If Infos(8) = 1 Then
+        If Infos(8) = 1 Or Boot Then
             Me.Visible = False
         End If
     End Sub
