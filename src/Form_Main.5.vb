@@ -348,8 +348,8 @@ Partial Public Class Form_Main
                     TabSvrsChoice.TabIndex = 2
                     found = True
                     ' Set twice for the same scrollbar reason as the favourites scroll.
-                    pnlcountry.VerticalScroll.Value = scroll
-                    pnlcountry.VerticalScroll.Value = scroll
+                    pnlcountry.VerticalScroll.Value = Math.Min(scroll, pnlcountry.VerticalScroll.Maximum)
+                    pnlcountry.VerticalScroll.Value = Math.Min(scroll, pnlcountry.VerticalScroll.Maximum)
                     Exit For
                 End If
                 If found = False Then

@@ -713,8 +713,8 @@ Partial Public Class Form_Main
         ' The pending scroll position is applied once, the first time the details tab is shown,
         ' and then cleared.
         If GoToDetails And TabSvrsChoice.SelectedTab.Name = "tbdetails" Then
-            pnldetails.VerticalScroll.Value = GoToDetails_value
-            pnldetails.VerticalScroll.Value = GoToDetails_value
+            pnldetails.VerticalScroll.Value = Math.Min(GoToDetails_value, pnldetails.VerticalScroll.Maximum)
+            pnldetails.VerticalScroll.Value = Math.Min(GoToDetails_value, pnldetails.VerticalScroll.Maximum)
             GoToDetails = False
         End If
     End Sub
