@@ -28,9 +28,10 @@ Friend Module H
     ''' <summary>Runs body on the UI thread, which pumps messages while idle.</summary>
     Public Sub UI(body As Action)
         If UiThread Is Nothing Then
-            ' Mono's settings provider finds no exe config when there is no entry assembly (as under
-            ' xunit): the program's settings are copied from this test assembly's config file.
-            For Each s As Configuration.SettingElement In CType(Configuration.ConfigurationManager.GetSection("applicationSettings/BriteVan.My.MySettings"), Configuration.ClientSettingsSection).Settings
+            ' Under the xunit runner the program's settings would come from the runner's config: they
+            ' are copied from this test assembly's config file.
+            Dim c = Configuration.ConfigurationManager.OpenExeConfiguration(GetType(H).Assembly.Location)
+            For Each s As Configuration.SettingElement In CType(c.GetSection("applicationSettings/BriteVan.My.MySettings"), Configuration.ClientSettingsSection).Settings
                 BriteVan.My.Settings(s.Name) = s.Value.ValueXml.InnerText
             Next
             UiThread = New Thread(Sub()

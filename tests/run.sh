@@ -23,7 +23,7 @@ export DISPLAY=:$(cat "$W/display") HOME=$W/home BRITEVAN_STUB_STATE=$W/state MO
   MONO_IOMAP=all PATH="$T/../stubs/bin:$PATH"
 set +e
 mono "$NUGET/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" "$W/tests/BriteVan.Tests.dll" \
-  -noshadow -xml "$W/results.xml" "$@"
+  -noshadow -appdomains denied -xml "$W/results.xml" "$@"
 passed=$(grep -o '<test [^>]*result="Pass"' "$W/results.xml" 2>/dev/null | wc -l)
 total=$(grep -o '<test ' "$W/results.xml" 2>/dev/null | wc -l)
 failed=$((total - passed))
