@@ -228,6 +228,7 @@ Public Class Jobs
     Public Sub J14_Tray_RestoreMenuAndConfirmClose()
         UI(Sub()
                Dim m = LogIn()
+               ' Minimizing needs a window manager, which Xvfb lacks: hidden as Form_Main_Resize hides it.
                m.Hide()
                CallPrivate(m, "ntfyicon_Click", m.ntfyicon, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
                Assert.True(m.Visible)
