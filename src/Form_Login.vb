@@ -30,7 +30,7 @@ Public Class Form_Login
             RBAutomatic.Checked = True
             btnconnect.PerformClick()
         End If
-        If Infos(8) = 1 Then
+        If Infos(8) = 1 Or Boot Then
             Me.Visible = False
         End If
     End Sub
@@ -43,8 +43,8 @@ Public Class Form_Login
             End If
             btnconnect.Enabled = False
             btnconnect.Visible = False
+            Login()
         End If
-        Login()
     End Sub
 
     Private Sub Form_Login_Load(sender As Object, e As EventArgs) Handles MyBase.Load
