@@ -683,7 +683,7 @@ Partial Public Class Form_Main
         End If
     End Sub
 
-    Private Sub ntfyicon_Click(sender As Object, e As MouseEventArgs) Handles ntfyicon.Click
+    Private Sub ntfyicon_Click(sender As Object, e As MouseEventArgs) Handles ntfyicon.MouseClick
         Try
             ' Tray clicks are ignored while the login form is visible. Left restores the main
             ' window, right toggles the tray form.

@@ -230,10 +230,12 @@ Public Class Jobs
                Dim m = LogIn()
                ' Minimizing needs a window manager, which Xvfb lacks: hidden as Form_Main_Resize hides it.
                m.Hide()
-               CallPrivate(m, "ntfyicon_Click", m.ntfyicon, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+               ' A click on the tray icon: Mono's NotifyIcon raises Click, then MouseClick, from its mouse-up.
+               Dim tray = Sub(b As MouseButtons) GetType(NotifyIcon).GetMethod("OnMouseUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(m.ntfyicon, {New MouseEventArgs(b, 1, 0, 0, 0)})
+               tray(MouseButtons.Left)
                Assert.True(m.Visible)
                Assert.Equal(FormWindowState.Normal, m.WindowState)
-               CallPrivate(m, "ntfyicon_Click", m.ntfyicon, New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0))
+               tray(MouseButtons.Right)
                Assert.True(AllList.FrmSystray.Visible)
                Assert.Equal("Pays-bas", AllList.FrmSystray.lbl_serv1.Text)
                Click(m.cbconfirmclose)
