@@ -114,6 +114,7 @@ Public Class Jobs
     Public Sub J07_Settings_SavedAndReadBack()
         UI(Sub()
                Dim m = LogIn()
+               Assert.Equal("Connectez-vous à votre compte", F.Form_Login.lbl_title.Text)
                Click(m.cbautostart)
                Click(m.cb_udp)
                Click(m.cb_langen)
@@ -133,6 +134,7 @@ Public Class Jobs
                Assert.True(m.cb_langen.Checked)
                Assert.True(m.AskClose)
                Assert.Equal("Subscription expired", Lang.LangStrings.Error_title_4)
+               Assert.Equal("Log in to your account", F.Form_Login.lbl_title.Text)
            End Sub)
     End Sub
 
