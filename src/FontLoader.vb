@@ -10,8 +10,9 @@ Module FontLoader
             fontCollection = New PrivateFontCollection()
             Dim fontMemPointer As IntPtr = Marshal.AllocCoTaskMem(My.Resources.Raleway_Light.Length)
             Marshal.Copy(My.Resources.Raleway_Light, 0, fontMemPointer, My.Resources.Raleway_Light.Length)
+            ' The collection reads the font from this memory for as long as it is used, so it is
+            ' not freed.
             fontCollection.AddMemoryFont(fontMemPointer, My.Resources.Raleway_Light.Length)
-            Marshal.FreeCoTaskMem(fontMemPointer)
         Catch ex As Exception
             Exit Sub
         End Try

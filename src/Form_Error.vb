@@ -110,6 +110,9 @@ Public Class Form_Error
         Me.txt_description.Text = Errors.Item(nb).Error_Description
         Me.txt_resolv.Text = Errors.Item(nb).Error_Resolv
         Me.Text = Errors.Item(nb).Error_Title
+        ' A window shown again keeps no button of the error it showed before.
+        Me.btn_goaccount.Visible = False
+        Me.btn_resolv.Visible = False
         If nb = 0 Or nb = 2 Or nb = 3 Or nb = 1 Then
             Me.btn_goaccount.Visible = True
         ElseIf nb = 4 Or nb = 6 Then

@@ -73,7 +73,12 @@ Public Class Form_Login
         End If
         Infos = CType(Regedit.GetStartOptions(), String())
         txtlogin.Text = Infos(3)
-        txtpass.Text = Infos(4)
+        Try
+            txtpass.Text = System.Text.Encoding.UTF8.GetString(System.Security.Cryptography.ProtectedData.Unprotect(Convert.FromBase64String(Infos(4)), Nothing, System.Security.Cryptography.DataProtectionScope.CurrentUser))
+        Catch ex As Exception
+            ' Empty, or saved in plain text by an earlier version.
+            txtpass.Text = Infos(4)
+        End Try
         If Infos(7) = 1 Then
             Dim xproc As New Process
             With xproc.StartInfo
@@ -91,6 +96,8 @@ Public Class Form_Login
             If Not xproc.StandardOutput.ReadToEnd().ToString.Contains("BriteVan") Then
                 AddtoStart(True)
             End If
+            xproc.WaitForExit()
+            xproc.Dispose()
         End If
         InitOptions()
         txtlogin.WatermarkColor = Color.FromArgb(147, 147, 147)
@@ -160,6 +167,9 @@ Public Class Form_Login
                     Dim json As HttpInfos_Login = JsonConvert.DeserializeObject(request.requestResult, GetType(HttpInfos_Login))
 
                     If json.result = "ok" Then
+                        ' Only credentials the server accepted are kept, the password encrypted for this Windows user.
+                        Registry.SetValue("HKEY_CURRENT_USER\Software\BriteVan\config", "login", txtlogin.Text)
+                        Registry.SetValue("HKEY_CURRENT_USER\Software\BriteVan\config", "password", Convert.ToBase64String(System.Security.Cryptography.ProtectedData.Protect(System.Text.Encoding.UTF8.GetBytes(txtpass.Text), Nothing, System.Security.Cryptography.DataProtectionScope.CurrentUser)))
                         If json.VPN_State = False Then
                             Form_Error.Show()
                             Form_Error.ShowError(3)
@@ -191,9 +201,10 @@ Public Class Form_Login
                         End If
                     End If
                 Catch ex As Exception
+                    Form_Error.Show()
+                    Form_Error.ShowError(9)
+                    btnconnect.Visible = True
                 End Try
-                Registry.SetValue("HKEY_CURRENT_USER\Software\BriteVan\config", "login", txtlogin.Text)
-                Registry.SetValue("HKEY_CURRENT_USER\Software\BriteVan\config", "password", txtpass.Text)
             End If
 
 

@@ -241,9 +241,9 @@ Partial Public Class Form_Main
         If AllList.Selectedsvr.OriginID <> id Or AllList.Selectedsvr.TypeChoice <> "Details" Then
 
             AllPanels_Details(id).BackColor = Color.FromArgb(255, 255, 255)
-            Me.Cursor = Cursors.Default
 
         End If
+        Me.Cursor = Cursors.Default
 
     End Sub
 
@@ -311,9 +311,9 @@ Partial Public Class Form_Main
         If AllList.Selectedsvr.OriginID <> id Or AllList.Selectedsvr.TypeChoice <> "Country" Then
 
             AllPanels_Country(id).BackColor = Color.FromArgb(255, 255, 255)
-            Me.Cursor = Cursors.Default
 
         End If
+        Me.Cursor = Cursors.Default
 
     End Sub
 

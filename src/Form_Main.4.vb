@@ -37,8 +37,9 @@ Partial Public Class Form_Main
 
         With f.Pnl
             .Size = New Size(680, 50)
-            ' Rows are stacked 50 pixels apart by index; ID 3 sits at y = 150.
-            .Location = New Point(1, ID * 50)
+            ' Rows are stacked 50 pixels apart by index; ID 3 sits at y = 150 of the list, wherever
+            ' it is scrolled.
+            .Location = New Point(1, ID * 50 + pnlfavoris.AutoScrollPosition.Y)
             .Visible = True
             ' Every control in the row carries its index in Tag. The handlers use it to index
             ' Pnl_Favoris, AllPanels_Favoris, AllLbl_Favoris, Allstar_Favoris and AllList.Favoris,
@@ -180,8 +181,8 @@ AddHandler Pnl_Favoris(ID).Star.Click, AddressOf Pnl_FavorisStar_Click
         Dim ID As String = CType(sender, Control).Tag
         If AllList.Selectedsvr.OriginID <> ID Or AllList.Selectedsvr.TypeChoice <> "Favoris" Then
             AllPanels_Favoris(ID).BackColor = Color.FromArgb(255, 255, 255)
-            Cursor = Cursors.Default
         End If
+        Cursor = Cursors.Default
     End Sub
 
 
@@ -290,6 +291,7 @@ AddHandler Pnl_Favoris(ID).Star.Click, AddressOf Pnl_FavorisStar_Click
             i += 1
         Next
 
+        Pnl_Favoris(ID).Pnl.Dispose()
         Pnl_Favoris.RemoveAt(ID)
 
         ' Removing all child panels and re-adding them renumbers positions and tags from 0 with no

@@ -201,7 +201,7 @@ Partial Public Class Form_Main
                         End If
                     Catch ex As Exception
                         Form_Error.Show()
-                        Form_Error.ShowCustomerError(Lang.LangStrings.Error_GetServers_title, Lang.LangStrings.Error_GetServers_title, Lang.LangStrings.Error_GetServers)
+                        Form_Error.ShowCustomerError(Lang.LangStrings.Error_GetServers_title, Lang.LangStrings.Error_GetServers, Lang.LangStrings.Error_GetServers)
                     End Try
 
                     Try

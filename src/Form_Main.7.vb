@@ -86,7 +86,7 @@ Partial Public Class Form_Main
             End If
             lstexceptips.SelectedItems(0).Remove()
         ElseIf InStr(testexist, lstexceptips.SelectedItems(0).Text + "@") <> 0 Then
-            Registry.SetValue("HKEY_CURRENT_USER\Software\BriteVan\config", "exceptions", Microsoft.VisualBasic.Strings.Replace(testexist, lstexceptips.SelectedItems(0).Text + "@", ""))
+            Registry.SetValue("HKEY_CURRENT_USER\Software\BriteVan\config", "exceptions", Microsoft.VisualBasic.Strings.Replace(testexist, lstexceptips.SelectedItems(0).Text + "@", "", 1, 1))
             lstexceptips.SelectedItems(0).Remove()
         End If
 
@@ -146,10 +146,11 @@ Partial Public Class Form_Main
         lbl_update_lastver.Text = "En cours..."
     End Sub
 
-    Public Sub DownloadUpdateEnded()
+    Public Sub DownloadUpdateEnded(sender As Object, e As System.ComponentModel.AsyncCompletedEventArgs)
         lbl_update_lastver.Text = "Lancement..."
         UpdateStarted = False
-        If Exists(AppPath + "BriteVan.exe") Then
+        ' A failed or cancelled download may leave a partial file, which is not run.
+        If e.Error Is Nothing And Not e.Cancelled And Exists(AppPath + "BriteVan.exe") Then
             Dim installer As New Process()
             With installer.StartInfo
                 .FileName = AppPath + "BriteVan.exe"

@@ -36,7 +36,7 @@ Public Class HttpRequest
             SendRequest()
             requestDone.WaitOne()
             If requestResult = "error_connect" Or requestResult = "error_unknow" Then
-                If TryNB = 2 Then
+                If TryNB = 2 And Not FrmM Is Nothing Then
                     FrmM.EndVPN()
                     Exit Sub
                 ElseIf TryNB = 1 Then
@@ -111,6 +111,9 @@ Public Class HttpRequest
                 requestResult = "error_unknow"
                 requestDone.Set()
             End If
+        Catch ex As Exception
+            requestResult = "error_unknow"
+            requestDone.Set()
         End Try
     End Sub
 

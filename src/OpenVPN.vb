@@ -85,6 +85,7 @@ Public Class OpenVPN
                 ' Désactiver le serveur VPN
                 sOpenVPN.Disconnect(False)
             End If
+            sOpenVPN.Close()
         End If
 
     End Sub
@@ -115,8 +116,8 @@ Public Class OpenVPN
     End Sub
 
     Private Sub ReceiveCallback(ByVal ar As IAsyncResult)
-        ' Any exception also ends the receive loop silently, because nothing posts BeginReceive
-        ' again.
+        ' Any exception ends the receive loop, because nothing posts BeginReceive again, and ends
+        ' the session unless it has ended already.
         Try
             ' After StopVPN disconnects the socket, a pending callback stops here without
             ' re-arming the receive.
@@ -130,11 +131,14 @@ Public Class OpenVPN
                 Dim bytesRead As Integer = client.EndReceive(ar)
 
                 ' A zero-byte read means the management port closed. No new receive is posted, so
-                ' the loop ends.
+                ' the loop ends, and so does the session unless it has ended already.
                 If bytesRead > 0 Then
-                    ' There might be more data, so store the data received so far.
+                    ' There might be more data, so store the data received so far and take only
+                    ' its complete lines; the rest waits for the next read.
                     Dim myStr As String = System.Text.Encoding.ASCII.GetString(state.buffer, 0, bytesRead)
                     state.sb.Append(myStr)
+                    myStr = state.sb.ToString(0, state.sb.ToString().LastIndexOf(vbLf) + 1)
+                    state.sb.Remove(0, myStr.Length)
 
                     ' Removes OpenVPN's 10-digit timestamp and flag prefix and puts the local time
                     ' in its place. For example, ">LOG:1650000000,I,Initialization Sequence
@@ -147,16 +151,18 @@ Public Class OpenVPN
                     ' Affichage de la réponse du serveur sur l'affichage standard
                     FrmM.AddDebug(myStr)
 
-                    ' traite sees only this chunk of at most 256 bytes, so a marker phrase split
-                    ' across two reads is not matched.
                     traite(client, myStr)
 
                     ' Get the rest of the data.
                     client.BeginReceive(state.buffer, 0, StateObject.BufferSize, 0, New AsyncCallback(AddressOf ReceiveCallback), state)
+                ElseIf FrmM.VPNState <> 0 Then
+                    FrmM.EndVPN()
                 End If
             End If
         Catch ex As Exception
-
+            If FrmM.VPNState <> 0 Then
+                FrmM.EndVPN()
+            End If
         End Try
     End Sub
 

@@ -21,6 +21,7 @@ Module RepairFunc
             app.Start()
             ' Removal has to finish before install starts, so the two runs never overlap.
             app.WaitForExit()
+            app.Dispose()
 
             Dim app2 As New Process
             Dim main2 = app2.StartInfo
@@ -30,6 +31,7 @@ Module RepairFunc
             main2.CreateNoWindow = True
             app2.Start()
             app2.WaitForExit()
+            app2.Dispose()
             Return True
         End If
     End Function
@@ -59,6 +61,7 @@ Module RepairFunc
             main.RedirectStandardOutput = False
             app.Start()
             app.WaitForExit()
+            app.Dispose()
 
             Dim app2 As New Process
             Dim main2 = app2.StartInfo
@@ -69,6 +72,7 @@ Module RepairFunc
             main2.RedirectStandardOutput = False
             app2.Start()
             app2.WaitForExit()
+            app2.Dispose()
             Return True
         Catch ex As Exception
             Return False

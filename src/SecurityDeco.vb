@@ -4,9 +4,9 @@ Public Class SecurityDeco
     Sub ActiveSecu()
         For Each Deco As ListViewItem In Form_Main.lvsecurity.Items
             ' Keeps the text before the last dot, because GetProcessesByName takes names without
-            ' an extension. For "app.exe", LastIndexOf gives 3 and Mid(text, 1, 3) gives "app".
-            Form_Main.AddDebug("Kill process: " & Mid(Deco.Text, 1, Deco.Text.LastIndexOf(".")) & vbNewLine)
-            KillProcess(Mid(Deco.Text, 1, Deco.Text.LastIndexOf(".")))
+            ' an extension: "app.exe" gives "app", and a name without a dot is kept whole.
+            Form_Main.AddDebug("Kill process: " & IO.Path.GetFileNameWithoutExtension(Deco.Text) & vbNewLine)
+            KillProcess(IO.Path.GetFileNameWithoutExtension(Deco.Text))
         Next
     End Sub
 

@@ -7,7 +7,7 @@ Module Service
     ''' Running. WaitForStatus has no timeout here, so this blocks until each state is reached.
     ''' </summary>
     Public Function ServiceGood() As Boolean
-        Dim srv As New ServiceController With {.ServiceName = "OpenVPNServiceLegacy"}
+        Using srv As New ServiceController With {.ServiceName = "OpenVPNServiceLegacy"}
         Try
             If srv.Status = ServiceProcess.ServiceControllerStatus.Running Then
                 srv.Stop()
@@ -26,6 +26,7 @@ Module Service
         Catch
             Return False
         End Try
+        End Using
     End Function
 
     ''' <summary>
@@ -33,7 +34,7 @@ Module Service
     ''' </summary>
     Public Function StopService()
         Try
-            Dim srv As New ServiceController With {.ServiceName = "OpenVPNServiceLegacy"}
+            Using srv As New ServiceController With {.ServiceName = "OpenVPNServiceLegacy"}
             If srv.Status = ServiceProcess.ServiceControllerStatus.Running Then
                 srv.Stop()
                 srv.WaitForStatus(ServiceProcess.ServiceControllerStatus.Stopped)
@@ -41,6 +42,7 @@ Module Service
             If srv.Status = ServiceProcess.ServiceControllerStatus.Stopped Then
                 Return True
             End If
+            End Using
         Catch ex As Exception
             Return False
         End Try

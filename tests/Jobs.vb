@@ -37,7 +37,9 @@ Public Class Jobs
                Assert.False(l.Visible)
                Assert.Equal("demo", Accountvar.Account.Username)
                Assert.Equal("demo", Reg("login"))
-               Assert.Equal("demo1234", Reg("password"))
+               Assert.NotEqual("demo1234", Reg("password"))
+               F.Form_Login = Nothing
+               Assert.Equal("demo1234", ShowLogin().txtpass.Text)
            End Sub)
     End Sub
 
@@ -216,6 +218,17 @@ Public Class Jobs
                Assert.True(m.pnl_update.Visible)
                Assert.Equal("Dernière version: 54", m.lbl_update_lastver.Text)
                Click(m.cbconfirmclose)
+               BriteVan.My.Settings("UpdateUrl") = Api & "missing/"
+               Try
+                   Dim failed = Modal(Sub()
+                                          Click(m.lbl_update_go)
+                                          Pump(Function() m.lbl_update_lastver.Text = "", 10, "failed download")
+                                      End Sub)
+                   Assert.Equal({Lang.LangStrings.UpdateOnWebsite}, failed)
+               Finally
+                   BriteVan.My.Settings("UpdateUrl") = Api
+               End Try
+               Assert.Equal("", Stub("installer.log"))
                Dim said = Modal(Sub()
                                     Click(m.lbl_update_go)
                                     Pump(Function() Stub("installer.log") <> "", 30, "installer run")

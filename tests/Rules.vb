@@ -68,6 +68,8 @@ Public Class Rules
                    F.Form_Error.Hide()
                    F.Form_Error.lbl_title.Text = ""
                Next
+               Assert.Equal("", Reg("login"))
+               Assert.Equal("", Reg("password"))
                l.txtlogin.Text = "abc"
                l.txtpass.Text = "abc"
                l.btnconnect.PerformClick()
@@ -89,6 +91,43 @@ Public Class Rules
                Assert.True(l.Visible)
                Assert.False(F.Form_Main.Visible)
                Assert.Null(Accountvar.Account.Username)
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub LogIn_NoServerOrMalformedReply_ShowsDataError()
+        Dim free As New TcpListener(IPAddress.Loopback, 0)
+        free.Start()
+        Dim badUrl = "http://127.0.0.1:" & CType(free.LocalEndpoint, IPEndPoint).Port & "/"
+        free.Stop()
+        ' A server that answers every request with a page instead of the login reply.
+        Dim bad As New HttpListener
+        bad.Prefixes.Add(badUrl)
+        bad.Start()
+        bad.BeginGetContext(Sub(ar)
+                                Dim r = bad.EndGetContext(ar).Response
+                                r.OutputStream.Write(Text.Encoding.ASCII.GetBytes("<html>"), 0, 6)
+                                r.Close()
+                            End Sub, Nothing)
+        UI(Sub()
+               Dim l = ShowLogin()
+               Try
+                   For Each url In {"http://127.0.0.1:1/", badUrl}
+                       BriteVan.My.Settings("ApiUrl") = url
+                       BriteVan.My.Settings("ApiUrlBackup") = url
+                       l.txtlogin.Text = "demo"
+                       l.txtpass.Text = "demo1234"
+                       l.btnconnect.PerformClick()
+                       Assert.Equal(Lang.LangStrings.Error_title_10, ErrorShown())
+                       Assert.True(l.btnconnect.Visible)
+                       F.Form_Error.Hide()
+                       F.Form_Error.lbl_title.Text = ""
+                   Next
+               Finally
+                   BriteVan.My.Settings("ApiUrl") = Api
+                   BriteVan.My.Settings("ApiUrlBackup") = Api
+                   bad.Close()
+               End Try
            End Sub)
     End Sub
 
@@ -268,12 +307,18 @@ Public Class Rules
                Dim m = LogIn()
                Dim exe = IO.Path.Combine(State, "utorrent")
                IO.File.Copy("/bin/sleep", exe)
-               Using p = Process.Start(New ProcessStartInfo(exe, "60") With {.UseShellExecute = False})
+               ' A program named without an extension, added from the Security tab.
+               Dim plain = IO.Path.Combine(State, "sleeper")
+               IO.File.Copy("/bin/sleep", plain)
+               Modal(Sub() Click(m.btnaddsecure), file:=plain)
+               Using p = Process.Start(New ProcessStartInfo(exe, "60") With {.UseShellExecute = False}),
+                     p2 = Process.Start(New ProcessStartInfo(plain, "60") With {.UseShellExecute = False})
                    Click(m.cbsecure)
                    m.ManualEndVPN = False
                    m.VPNState = 1
                    m.EndVPN()
                    Assert.True(p.WaitForExit(5000))
+                   Assert.True(p2.WaitForExit(5000))
                End Using
                Assert.Contains("Kill process: utorrent", m.FDebug.txtdebug.Text)
                Assert.True(m.tmwaittoconnect.Enabled)
@@ -340,7 +385,10 @@ Public Class Rules
                    Assert.Equal(Lang.LangStrings.DisconnectVPN, m.btn_vpn.Text)
                    Say(peer, "SUCCESS: real-time log notification set to ON")
                    Assert.Equal("hold release" & vbCrLf, Heard(peer))
-                   Say(peer, ">PASSWORD:Need 'Auth' username/password")
+                   ' The prompt split across two reads.
+                   peer.Send(Text.Encoding.ASCII.GetBytes(">PASSWORD:Need 'Auth' user"))
+                   Idle(300)
+                   Say(peer, "name/password")
                    Assert.Equal("username Auth ""demo""" & vbCrLf, Heard(peer))
                    Say(peer, "SUCCESS: 'Auth' username entered, but not yet verified")
                    Assert.Equal("password Auth ""demo1234""" & vbCrLf, Heard(peer))
@@ -357,6 +405,8 @@ Public Class Rules
                    Assert.Contains("flushdns", Stub("ipconfig.log"))
                    Assert.Equal("static", Stub(IO.Path.Combine("dns", AllList.DefNetwork.Name)).Trim())
                    m.tm_connected.Enabled = False
+                   ' Ended here, so the port closing below ends nothing after this test.
+                   m.VPNState = 0
                End Using
            End Sub)
     End Sub
@@ -382,6 +432,15 @@ Public Class Rules
                        Assert.Equal(c(0).StartsWith("Connection"), m.tmwaittoconnect.Enabled)
                        m.tmwaittoconnect.Enabled = False
                    End Using
+               Next
+               ' OpenVPN gone: its management port closed, or reset.
+               For Each abort In {False, True}
+                   m.ManualEndVPN = True
+                   m.VPNState = 1
+                   Dim peer = Management(m)
+                   If abort Then peer.LingerState = New LingerOption(True, 0)
+                   peer.Close()
+                   Pump(Function() m.VPNState = 0, 10, If(abort, "reset", "closed") & " port")
                Next
            End Sub)
     End Sub
