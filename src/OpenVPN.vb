@@ -137,7 +137,8 @@ Public Class OpenVPN
                     ' its complete lines; the rest waits for the next read.
                     Dim myStr As String = System.Text.Encoding.ASCII.GetString(state.buffer, 0, bytesRead)
                     state.sb.Append(myStr)
-                    myStr = state.sb.ToString(0, state.sb.ToString().LastIndexOf(vbLf) + 1)
+                    myStr = state.sb.ToString()
+                    myStr = myStr.Substring(0, myStr.LastIndexOf(vbLf) + 1)
                     state.sb.Remove(0, myStr.Length)
 
                     ' Removes OpenVPN's 10-digit timestamp and flag prefix and puts the local time
