@@ -71,7 +71,7 @@ Public Class Form_Login
         If Registry.GetValue("HKEY_CURRENT_USER\Software\BriteVan\config", "autologin", "") = "" Then
             Regedit.SetNewRegedit()
         End If
-        Infos = CType(Regedit.GetStartOptions(), String())
+        Infos = Regedit.GetStartOptions()
         txtlogin.Text = Infos(3)
         Try
             txtpass.Text = System.Text.Encoding.UTF8.GetString(System.Security.Cryptography.ProtectedData.Unprotect(Convert.FromBase64String(Infos(4)), Nothing, System.Security.Cryptography.DataProtectionScope.CurrentUser))
@@ -87,13 +87,12 @@ Public Class Form_Login
                 .UseShellExecute = False
                 .RedirectStandardOutput = True
                 .CreateNoWindow = True
-                .RedirectStandardOutput = True
                 .RedirectStandardError = True
                 .RedirectStandardInput = True
             End With
             xproc.Start()
 
-            If Not xproc.StandardOutput.ReadToEnd().ToString.Contains("BriteVan") Then
+            If Not xproc.StandardOutput.ReadToEnd().Contains("BriteVan") Then
                 AddtoStart(True)
             End If
             xproc.WaitForExit()
@@ -214,7 +213,7 @@ Public Class Form_Login
     End Sub
 
     Private Sub Txtpass_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtpass.KeyPress
-        If e.KeyChar = Chr(13) Then 'Touche ENTER
+        If e.KeyChar = ControlChars.Cr Then 'Touche ENTER
             btnconnect.PerformClick()
         End If
     End Sub
@@ -259,7 +258,6 @@ Public Class Form_Login
             tmp.Y = Me.Location.Y + (e.Y - MouseDownY)
 
             Me.Location = tmp
-            tmp = New Point
         End If
     End Sub
 

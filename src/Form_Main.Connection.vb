@@ -197,8 +197,7 @@ Partial Public Class Form_Main
     Sub EnableSecurity()
         ' Setting cbsecure.Checked to a new value also raises cbsecure_CheckedChanged, which sets
         ' the same state and saves it again.
-        Dim ActualStatus = SecurityState
-        If ActualStatus Then
+        If SecurityState Then
             SecurityState = False
             cbsecure.Checked = False
         Else
@@ -327,8 +326,8 @@ Partial Public Class Form_Main
             Me.Invoke(d)
         Else
             If SecurityState Then
-                Dim SecuriteDeco2 = New SecurityDeco
-                SecuriteDeco2.ActiveSecu()
+                Dim Deco As New SecurityDeco
+                Deco.ActiveSecu()
             End If
         End If
     End Sub
@@ -484,7 +483,6 @@ Partial Public Class Form_Main
         ' This drops the last folder of the startup path and keeps a trailing backslash.
         ' "C:\Prog\bin" becomes "C:\Prog\".
         AppPath = AppPath.Substring(0, AppPath.LastIndexOf(IO.Path.DirectorySeparatorChar)) & "\"
-        AppPath.Substring(0, AppPath.LastIndexOf("\"))
 
         AutoLogin = Form_Login.Infos(1).ToString
         AutoConnect = Form_Login.Infos(2).ToString

@@ -48,12 +48,12 @@ Partial Public Class Form_Main
         Dim IpFinale As String
         IpFinale = Mid(txt_ip.Text, 1, txt_ip.Text.LastIndexOf(".")) + ".0"
 
-        Dim testexist = Registry.GetValue("HKEY_CURRENT_USER\Software\BriteVan\config", "exceptions", "")
+        Dim ExcludedIps = Registry.GetValue("HKEY_CURRENT_USER\Software\BriteVan\config", "exceptions", "")
 
-        If testexist = "" Then
+        If ExcludedIps = "" Then
             Registry.SetValue("HKEY_CURRENT_USER\Software\BriteVan\config", "exceptions", IpFinale)
         Else
-            Registry.SetValue("HKEY_CURRENT_USER\Software\BriteVan\config", "exceptions", testexist & "@" & IpFinale)
+            Registry.SetValue("HKEY_CURRENT_USER\Software\BriteVan\config", "exceptions", ExcludedIps & "@" & IpFinale)
         End If
 
         ExtraExceptIps += vbNewLine + "route " + IpFinale + " 255.255.255.0 net_gateway"
@@ -76,26 +76,26 @@ Partial Public Class Form_Main
             Exit Sub
         End If
 
-        Dim testexist = Registry.GetValue("HKEY_CURRENT_USER\Software\BriteVan\config", "exceptions", "")
+        Dim ExcludedIps = Registry.GetValue("HKEY_CURRENT_USER\Software\BriteVan\config", "exceptions", "")
 
-        If InStr(testexist, "@" + lstexceptips.SelectedItems(0).Text) <> 0 Or testexist = lstexceptips.SelectedItems(0).Text Then
-            If InStr(testexist, "@") = 0 Then
+        If InStr(ExcludedIps, "@" + lstexceptips.SelectedItems(0).Text) <> 0 Or ExcludedIps = lstexceptips.SelectedItems(0).Text Then
+            If InStr(ExcludedIps, "@") = 0 Then
                 Registry.SetValue("HKEY_CURRENT_USER\Software\BriteVan\config", "exceptions", "")
             Else
-                Registry.SetValue("HKEY_CURRENT_USER\Software\BriteVan\config", "exceptions", Microsoft.VisualBasic.Strings.Replace(testexist, "@" + lstexceptips.SelectedItems(0).Text, ""))
+                Registry.SetValue("HKEY_CURRENT_USER\Software\BriteVan\config", "exceptions", Microsoft.VisualBasic.Strings.Replace(ExcludedIps, "@" + lstexceptips.SelectedItems(0).Text, ""))
             End If
             lstexceptips.SelectedItems(0).Remove()
-        ElseIf InStr(testexist, lstexceptips.SelectedItems(0).Text + "@") <> 0 Then
-            Registry.SetValue("HKEY_CURRENT_USER\Software\BriteVan\config", "exceptions", Microsoft.VisualBasic.Strings.Replace(testexist, lstexceptips.SelectedItems(0).Text + "@", "", 1, 1))
+        ElseIf InStr(ExcludedIps, lstexceptips.SelectedItems(0).Text + "@") <> 0 Then
+            Registry.SetValue("HKEY_CURRENT_USER\Software\BriteVan\config", "exceptions", Microsoft.VisualBasic.Strings.Replace(ExcludedIps, lstexceptips.SelectedItems(0).Text + "@", "", 1, 1))
             lstexceptips.SelectedItems(0).Remove()
         End If
 
-        testexist = Registry.GetValue("HKEY_CURRENT_USER\Software\BriteVan\config", "exceptions", "")
+        ExcludedIps = Registry.GetValue("HKEY_CURRENT_USER\Software\BriteVan\config", "exceptions", "")
 
         ExtraExceptIps = ""
         lstexceptips.Items.Clear()
 
-        If testexist <> "" Then
+        If ExcludedIps <> "" Then
             Dim strs() As String
             strs = Split(Registry.GetValue("HKEY_CURRENT_USER\Software\BriteVan\config", "exceptions", ""), "@")
             Dim s As Integer

@@ -19,20 +19,20 @@ Partial Public Class Form_Main
             .FromList = FromList
         }
 
-        Dim FAvo_LongNAme As String = ""
-        Dim FAvo_ShortNAme As String = ""
+        Dim Favo_LongName As String = ""
+        Dim Favo_ShortName As String = ""
         If FromList = "Country" Then
-            FAvo_LongNAme = AllList.Country.Country(OriginID).LongName
-            FAvo_ShortNAme = AllList.Country.Country(OriginID).ShortName
+            Favo_LongName = AllList.Country.Country(OriginID).LongName
+            Favo_ShortName = AllList.Country.Country(OriginID).ShortName
         ElseIf FromList = "Details" Then
-            FAvo_LongNAme = AllList.Svrs.Serveurs(OriginID).LongName
-            FAvo_ShortNAme = AllList.Svrs.Serveurs(OriginID).ShortName
+            Favo_LongName = AllList.Svrs.Serveurs(OriginID).LongName
+            Favo_ShortName = AllList.Svrs.Serveurs(OriginID).ShortName
         End If
 
         ' When False, no entry is appended here, so AllList.Favoris must already hold this
         ' favourite at index ID or the two lists fall out of step.
         If AddOrigin = True Then
-            AllList.Favoris.Add(New AllList.Favoris_str With {.TypeChoice = FromList, .LongName = FAvo_LongNAme, .ShortName = FAvo_ShortNAme})
+            AllList.Favoris.Add(New AllList.Favoris_str With {.TypeChoice = FromList, .LongName = Favo_LongName, .ShortName = Favo_ShortName})
         End If
 
         With f.Pnl
@@ -80,21 +80,21 @@ Partial Public Class Form_Main
         AllLbl_Favoris.Add(f.lbl)
         Allstar_Favoris.Add(f.Star)
 
-AddHandler f.Pnl.MouseHover, AddressOf Pnl_Favoris_MouseHover
-AddHandler f.Star.MouseHover, AddressOf Pnl_FavorisStar_MouseHover
-AddHandler f.img.MouseHover, AddressOf Pnl_Favoris_MouseHover
-AddHandler f.lbl.MouseHover, AddressOf Pnl_Favoris_MouseHover
+        AddHandler f.Pnl.MouseHover, AddressOf Pnl_Favoris_MouseHover
+        AddHandler f.Star.MouseHover, AddressOf Pnl_FavorisStar_MouseHover
+        AddHandler f.img.MouseHover, AddressOf Pnl_Favoris_MouseHover
+        AddHandler f.lbl.MouseHover, AddressOf Pnl_Favoris_MouseHover
 
-AddHandler f.Pnl.MouseLeave, AddressOf Pnl_Favoris_MouseLeave
-AddHandler f.Star.MouseLeave, AddressOf Pnl_FavorisStar_MouseLeave
-AddHandler f.img.MouseLeave, AddressOf Pnl_Favoris_MouseLeave
-AddHandler f.lbl.MouseLeave, AddressOf Pnl_Favoris_MouseLeave
+        AddHandler f.Pnl.MouseLeave, AddressOf Pnl_Favoris_MouseLeave
+        AddHandler f.Star.MouseLeave, AddressOf Pnl_FavorisStar_MouseLeave
+        AddHandler f.img.MouseLeave, AddressOf Pnl_Favoris_MouseLeave
+        AddHandler f.lbl.MouseLeave, AddressOf Pnl_Favoris_MouseLeave
 
-AddHandler f.Pnl.Click, AddressOf Pnl_Favoris_Click
-AddHandler f.img.Click, AddressOf Pnl_Favoris_Click
-AddHandler f.lbl.Click, AddressOf Pnl_Favoris_Click
+        AddHandler f.Pnl.Click, AddressOf Pnl_Favoris_Click
+        AddHandler f.img.Click, AddressOf Pnl_Favoris_Click
+        AddHandler f.lbl.Click, AddressOf Pnl_Favoris_Click
 
-AddHandler f.Star.Click, AddressOf Pnl_FavorisStar_Click
+        AddHandler f.Star.Click, AddressOf Pnl_FavorisStar_Click
 
         pnlfavoris.VerticalScroll.Value = 0
         pnlfavoris.VerticalScroll.Value = 0
@@ -131,21 +131,21 @@ AddHandler f.Star.Click, AddressOf Pnl_FavorisStar_Click
         AllLbl_Favoris.Add(Pnl_Favoris(ID).lbl)
         Allstar_Favoris.Add(Pnl_Favoris(ID).Star)
 
-AddHandler Pnl_Favoris(ID).Pnl.MouseHover, AddressOf Pnl_Favoris_MouseHover
-AddHandler Pnl_Favoris(ID).Star.MouseHover, AddressOf Pnl_FavorisStar_MouseHover
-AddHandler Pnl_Favoris(ID).img.MouseHover, AddressOf Pnl_Favoris_MouseHover
-AddHandler Pnl_Favoris(ID).lbl.MouseHover, AddressOf Pnl_Favoris_MouseHover
+        AddHandler Pnl_Favoris(ID).Pnl.MouseHover, AddressOf Pnl_Favoris_MouseHover
+        AddHandler Pnl_Favoris(ID).Star.MouseHover, AddressOf Pnl_FavorisStar_MouseHover
+        AddHandler Pnl_Favoris(ID).img.MouseHover, AddressOf Pnl_Favoris_MouseHover
+        AddHandler Pnl_Favoris(ID).lbl.MouseHover, AddressOf Pnl_Favoris_MouseHover
 
-AddHandler Pnl_Favoris(ID).Pnl.MouseLeave, AddressOf Pnl_Favoris_MouseLeave
-AddHandler Pnl_Favoris(ID).Star.MouseLeave, AddressOf Pnl_FavorisStar_MouseLeave
-AddHandler Pnl_Favoris(ID).img.MouseLeave, AddressOf Pnl_Favoris_MouseLeave
-AddHandler Pnl_Favoris(ID).lbl.MouseLeave, AddressOf Pnl_Favoris_MouseLeave
+        AddHandler Pnl_Favoris(ID).Pnl.MouseLeave, AddressOf Pnl_Favoris_MouseLeave
+        AddHandler Pnl_Favoris(ID).Star.MouseLeave, AddressOf Pnl_FavorisStar_MouseLeave
+        AddHandler Pnl_Favoris(ID).img.MouseLeave, AddressOf Pnl_Favoris_MouseLeave
+        AddHandler Pnl_Favoris(ID).lbl.MouseLeave, AddressOf Pnl_Favoris_MouseLeave
 
-AddHandler Pnl_Favoris(ID).Pnl.Click, AddressOf Pnl_Favoris_Click
-AddHandler Pnl_Favoris(ID).img.Click, AddressOf Pnl_Favoris_Click
-AddHandler Pnl_Favoris(ID).lbl.Click, AddressOf Pnl_Favoris_Click
+        AddHandler Pnl_Favoris(ID).Pnl.Click, AddressOf Pnl_Favoris_Click
+        AddHandler Pnl_Favoris(ID).img.Click, AddressOf Pnl_Favoris_Click
+        AddHandler Pnl_Favoris(ID).lbl.Click, AddressOf Pnl_Favoris_Click
 
-AddHandler Pnl_Favoris(ID).Star.Click, AddressOf Pnl_FavorisStar_Click
+        AddHandler Pnl_Favoris(ID).Star.Click, AddressOf Pnl_FavorisStar_Click
 
     End Sub
 
@@ -212,8 +212,8 @@ AddHandler Pnl_Favoris(ID).Star.Click, AddressOf Pnl_FavorisStar_Click
         ' favourite no longer appears there.
         If lastconf <> "" Then
             s = CStr(lastconf)
-            Dim s2 As AllList.SelectedSvr_Str = JsonConvert.DeserializeObject(Of AllList.SelectedSvr_Str)(s)
-            If AllList.FrmSystray.lbl_serv2.Text = Pnl_Favoris(ID).lbl.Text And s2.TypeChoice = "Favoris" Then
+            Dim LastSvr As AllList.SelectedSvr_Str = JsonConvert.DeserializeObject(Of AllList.SelectedSvr_Str)(s)
+            If AllList.FrmSystray.lbl_serv2.Text = Pnl_Favoris(ID).lbl.Text And LastSvr.TypeChoice = "Favoris" Then
                 Registry.SetValue("HKEY_CURRENT_USER\Software\BriteVan\config", "last", "")
                 AllList.FrmSystray.pnl_serv2.Visible = False
             End If

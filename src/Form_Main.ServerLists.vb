@@ -1,7 +1,7 @@
 Imports BriteVan.Theme
 Imports System.ServiceProcess
 Imports System
-Imports NewtonJson = Newtonsoft.Json
+Imports Newtonsoft.Json
 Imports System.Drawing.Drawing2D
 
 Partial Public Class Form_Main

@@ -257,7 +257,7 @@ Partial Public Class Form_Main
                                 For Each childnode As XmlElement In entry.ChildNodes
                                     If childnode.LocalName = "PORTNUMBER" Then
 
-                                        lst_ports.Items.Add(childnode.InnerText.ToString)
+                                        lst_ports.Items.Add(childnode.InnerText)
 
                                     End If
                                 Next
@@ -423,7 +423,6 @@ Partial Public Class Form_Main
         If SpecialSelectedsvr.TypeChoice = "Country" Then
             For Each panel As Panel In AllPanels_Country
                 If Country.Country(CInt(panel.Tag)).LongName = SpecialSelectedsvr.LongName And Country.Country(CInt(panel.Tag)).ShortName = SpecialSelectedsvr.Country_ISO Then
-                    Dim id As Integer = CInt(panel.Tag)
                     found = True
                     Exit For
                 End If
@@ -432,7 +431,6 @@ Partial Public Class Form_Main
 
             For Each panel As Panel In AllPanels_Favoris
                 If Favoris(CInt(panel.Tag)).LongName = SpecialSelectedsvr.LongName Then
-                    Dim id As Integer = CInt(panel.Tag)
                     found = True
                     Exit For
                 End If
@@ -441,7 +439,6 @@ Partial Public Class Form_Main
 
             For Each panel As Panel In AllPanels_Details
                 If Svrs.Serveurs(CInt(panel.Tag)).LongName = SpecialSelectedsvr.LongName And Mid(Svrs.Serveurs(CInt(panel.Tag)).ShortName, 1, 2) = SpecialSelectedsvr.Country_ISO Then
-                    Dim id As Integer = CInt(panel.Tag)
                     found = True
                     Exit For
                 End If

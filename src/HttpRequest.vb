@@ -92,8 +92,7 @@ Public Class HttpRequest
             End If
 
             Dim request As WebRequest = WebRequest.Create(completeURL)
-            Dim noCachePolicy As System.Net.Cache.RequestCachePolicy = New System.Net.Cache.HttpRequestCachePolicy(System.Net.Cache.HttpRequestCacheLevel.NoCacheNoStore)
-            request.CachePolicy = noCachePolicy
+            request.CachePolicy = New System.Net.Cache.HttpRequestCachePolicy(System.Net.Cache.HttpRequestCacheLevel.NoCacheNoStore)
             Dim rep As WebResponse = request.GetResponse()
 
             Dim data As Stream = rep.GetResponseStream()

@@ -3,7 +3,7 @@ Module Lang
     ''' Single shared instance that the rest of the program reads. Every property is Nothing until
     ''' setLang runs, so setLang has to be called before any text is shown.
     ''' </summary>
-    Public LangStrings As New c
+    Public LangStrings As New Texts
 
     ''' <summary>
     ''' Chooses the language for the whole program. Calling it again overwrites every property. A
@@ -28,7 +28,7 @@ Module Lang
     ''' assigned in both setters. A property set only in setFrench would keep its French text after
     ''' a switch to English, or stay Nothing if English was chosen first.
     ''' </summary>
-    Public Class c
+    Public Class Texts
         '==================
         '== ERREUR PAGE ===
         '_ERROR_1 = Pas de port TCP

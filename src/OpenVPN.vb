@@ -266,7 +266,7 @@ Public Class OpenVPN
             For Each a As System.Net.NetworkInformation.NetworkInterface In adaptateurs
                 Dim ip As System.Net.NetworkInformation.IPInterfaceProperties = a.GetIPProperties
 
-                If InStr(a.Description.ToString, "TAP-Windows Adapter") Then
+                If InStr(a.Description, "TAP-Windows Adapter") Then
                     TAPWind = True
                     Exit For
                 End If

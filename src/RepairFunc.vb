@@ -13,22 +13,22 @@ Module RepairFunc
             Return False
         Else
             Dim app As New Process
-            Dim main = app.StartInfo
-            main.FileName = Form_Main.AppPath & "bin\openvpnserv.exe"
-            main.Arguments = "-remove"
-            main.UseShellExecute = False
-            main.CreateNoWindow = True
+            Dim info = app.StartInfo
+            info.FileName = Form_Main.AppPath & "bin\openvpnserv.exe"
+            info.Arguments = "-remove"
+            info.UseShellExecute = False
+            info.CreateNoWindow = True
             app.Start()
             ' Removal has to finish before install starts, so the two runs never overlap.
             app.WaitForExit()
             app.Dispose()
 
             Dim app2 As New Process
-            Dim main2 = app2.StartInfo
-            main2.FileName = Form_Main.AppPath & "bin\openvpnserv.exe"
-            main2.Arguments = "-install"
-            main2.UseShellExecute = False
-            main2.CreateNoWindow = True
+            Dim info2 = app2.StartInfo
+            info2.FileName = Form_Main.AppPath & "bin\openvpnserv.exe"
+            info2.Arguments = "-install"
+            info2.UseShellExecute = False
+            info2.CreateNoWindow = True
             app2.Start()
             app2.WaitForExit()
             app2.Dispose()
@@ -52,24 +52,24 @@ Module RepairFunc
                 Return False
             End If
             Dim app As New Process
-            Dim main = app.StartInfo
-            main.FileName = Form_Main.AppPath & "driver\tapinstall.exe"
+            Dim info = app.StartInfo
+            info.FileName = Form_Main.AppPath & "driver\tapinstall.exe"
             ' The inf path is quoted so an install folder with spaces stays one argument.
-            main.Arguments = "remove " & Chr(34) & Form_Main.AppPath & "driver\OemVista.inf" & Chr(34) & " " & "tap0901"
-            main.UseShellExecute = False
-            main.CreateNoWindow = True
-            main.RedirectStandardOutput = False
+            info.Arguments = "remove " & ControlChars.Quote & Form_Main.AppPath & "driver\OemVista.inf" & ControlChars.Quote & " " & "tap0901"
+            info.UseShellExecute = False
+            info.CreateNoWindow = True
+            info.RedirectStandardOutput = False
             app.Start()
             app.WaitForExit()
             app.Dispose()
 
             Dim app2 As New Process
-            Dim main2 = app2.StartInfo
-            main2.FileName = Form_Main.AppPath & "driver\tapinstall.exe"
-            main2.Arguments = "install " & Chr(34) & Form_Main.AppPath & "driver\OemVista.inf" & Chr(34) & " " & "tap0901"
-            main2.UseShellExecute = False
-            main2.CreateNoWindow = True
-            main2.RedirectStandardOutput = False
+            Dim info2 = app2.StartInfo
+            info2.FileName = Form_Main.AppPath & "driver\tapinstall.exe"
+            info2.Arguments = "install " & ControlChars.Quote & Form_Main.AppPath & "driver\OemVista.inf" & ControlChars.Quote & " " & "tap0901"
+            info2.UseShellExecute = False
+            info2.CreateNoWindow = True
+            info2.RedirectStandardOutput = False
             app2.Start()
             app2.WaitForExit()
             app2.Dispose()

@@ -30,8 +30,8 @@ Public Class Rules
 
     <Fact>
     Public Sub Lang_EveryTextInBothLanguages_UnknownIsEnglish()
-        Dim props = GetType(Lang.c).GetProperties()
-        Dim fr = New Lang.c, en = New Lang.c
+        Dim props = GetType(Lang.Texts).GetProperties()
+        Dim fr = New Lang.Texts, en = New Lang.Texts
         fr.setFrench()
         en.setEnglish()
         For Each p In props
