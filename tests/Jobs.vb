@@ -5,7 +5,7 @@ Imports Microsoft.Win32
 Public Class Jobs
 
     <Fact>
-    Public Sub J01_Start_FirstRunDefaults_SavedLogin_AutoLogin()
+    Public Sub Start_FirstRunDefaults_SavedLogin_AutoLogin()
         UI(Sub()
                ShowLogin()
                Assert.Equal("0", Reg("autologin"))
@@ -26,7 +26,7 @@ Public Class Jobs
     End Sub
 
     <Fact>
-    Public Sub J02_LogIn_EnterInPassword()
+    Public Sub LogIn_EnterInPassword()
         UI(Sub()
                Http("test/paid?username=demo")
                Dim l = ShowLogin()
@@ -44,7 +44,7 @@ Public Class Jobs
     End Sub
 
     <Fact>
-    Public Sub J03_MainWindow_ListsSelectionTray()
+    Public Sub MainWindow_ListsSelectionTray()
         UI(Sub()
                ShowLogin()
                F.Form_Login = Nothing
@@ -65,7 +65,7 @@ Public Class Jobs
     End Sub
 
     <Fact>
-    Public Sub J04_ChooseServer_DetailsThenCountry()
+    Public Sub ChooseServer_DetailsThenCountry()
         UI(Sub()
                Dim m = LogIn()
                Click(m.pnldetails.Controls(1).Controls(0))
@@ -82,7 +82,7 @@ Public Class Jobs
     End Sub
 
     <Fact>
-    Public Sub J05_Favourites_StarAddsAndRemoves()
+    Public Sub Favourites_StarAddsAndRemoves()
         UI(Sub()
                Dim m = LogIn()
                Click(m.pnldetails.Controls(3).Controls(2))
@@ -95,7 +95,7 @@ Public Class Jobs
     End Sub
 
     <Fact>
-    Public Sub J06_Connect_WritesConfigThenAdapterError()
+    Public Sub Connect_WritesConfigThenAdapterError()
         UI(Sub()
                Dim m = LogIn()
                Dim cfg = IO.Path.Combine(Root, "config", "openvpn.cfg")
@@ -113,7 +113,7 @@ Public Class Jobs
     End Sub
 
     <Fact>
-    Public Sub J07_Settings_SavedAndReadBack()
+    Public Sub Settings_SavedAndReadBack()
         UI(Sub()
                Dim m = LogIn()
                Assert.Equal("Connectez-vous à votre compte", F.Form_Login.lbl_title.Text)
@@ -141,7 +141,7 @@ Public Class Jobs
     End Sub
 
     <Fact>
-    Public Sub J08_KillList_AddRemoveEnable()
+    Public Sub KillList_AddRemoveEnable()
         UI(Sub()
                Dim m = LogIn()
                m.MainTab.SelectedTab = m.tb_secure
@@ -161,7 +161,7 @@ Public Class Jobs
     End Sub
 
     <Fact>
-    Public Sub J09_Exclusions_AddBecomesRouteLine()
+    Public Sub Exclusions_AddBecomesRouteLine()
         UI(Sub()
                Dim m = LogIn()
                m.MainTab.SelectedTab = m.tb_exclude
@@ -175,7 +175,7 @@ Public Class Jobs
     End Sub
 
     <Fact>
-    Public Sub J10_Ports_FetchedIntoList()
+    Public Sub Ports_FetchedIntoList()
         UI(Sub()
                Dim m = LogIn()
                Click(m.btn_getports)
@@ -186,7 +186,7 @@ Public Class Jobs
     End Sub
 
     <Fact>
-    Public Sub J11_Help_DebugLogAndRepairs()
+    Public Sub Help_DebugLogAndRepairs()
         UI(Sub()
                Dim m = LogIn()
                Click(m.BtnShowDebug)
@@ -202,7 +202,7 @@ Public Class Jobs
     End Sub
 
     <Fact>
-    Public Sub J12_Account_NameAndValidity()
+    Public Sub Account_NameAndValidity()
         UI(Sub()
                Dim m = LogIn()
                Assert.Equal("demo", m.lbl_username.Text)
@@ -211,7 +211,7 @@ Public Class Jobs
     End Sub
 
     <Fact>
-    Public Sub J13_Update_OfferedDownloadedRun()
+    Public Sub Update_OfferedDownloadedRun()
         UI(Sub()
                Dim m = LogIn()
                m.MainTab.SelectedTab = m.tb_settings
@@ -240,7 +240,7 @@ Public Class Jobs
     End Sub
 
     <Fact>
-    Public Sub J14_Tray_RestoreMenuAndConfirmClose()
+    Public Sub Tray_RestoreMenuAndConfirmClose()
         UI(Sub()
                Dim m = LogIn()
                ' Minimizing needs a window manager, which Xvfb lacks: hidden as Form_Main_Resize hides it.
@@ -261,7 +261,7 @@ Public Class Jobs
     End Sub
 
     <Fact>
-    Public Sub J15_ErrorWindow_ServiceErrorResolved()
+    Public Sub ErrorWindow_ServiceErrorResolved()
         UI(Sub()
                Lang.setLang("fr")
                F.Form_Main.AppPath = Root & "\"
