@@ -11,7 +11,7 @@ Imports Microsoft.Win32
 ''' thread, and replies come back to it through Invoke), against the install folder, the API
 ''' stand-in and the stand-ins' state folder that tests/run.sh prepares.
 ''' </summary>
-Friend Module H
+Friend Module Harness
     Public ReadOnly Root As String = Environment.GetEnvironmentVariable("BRITEVAN_ROOT")
     Public ReadOnly Api As String = "http://127.0.0.1:" & Environment.GetEnvironmentVariable("BRITEVAN_PORT") & "/"
     Public ReadOnly State As String = Environment.GetEnvironmentVariable("BRITEVAN_STUB_STATE")
@@ -30,7 +30,7 @@ Friend Module H
         If UiThread Is Nothing Then
             ' Under the xunit runner the program's settings would come from the runner's config: they
             ' are copied from this test assembly's config file.
-            Dim c = Configuration.ConfigurationManager.OpenExeConfiguration(GetType(H).Assembly.Location)
+            Dim c = Configuration.ConfigurationManager.OpenExeConfiguration(GetType(Harness).Assembly.Location)
             For Each s As Configuration.SettingElement In CType(c.GetSection("applicationSettings/BriteVan.My.MySettings"), Configuration.ClientSettingsSection).Settings
                 BriteVan.My.Settings(s.Name) = s.Value.ValueXml.InnerText
             Next
@@ -109,7 +109,7 @@ Friend Module H
     ''' message box its button named answer (else it is closed). Returns each message box's text.
     ''' </summary>
     Public Function Modal(act As Action, Optional answer As DialogResult = DialogResult.OK, Optional file As String = Nothing) As List(Of String)
-        H.Answer = answer
+        Harness.Answer = answer
         AnswerFile = file
         Said = New List(Of String)
         Try
