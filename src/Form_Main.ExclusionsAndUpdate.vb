@@ -97,7 +97,7 @@ Partial Public Class Form_Main
 
         If ExcludedIps <> "" Then
             Dim strs() As String
-            strs = Split(Registry.GetValue("HKEY_CURRENT_USER\Software\BriteVan\config", "exceptions", ""), "@")
+            strs = Split(ExcludedIps, "@")
             Dim s As Integer
             For s = 0 To UBound(strs, 1)
                 ExtraExceptIps += vbNewLine + "route " + strs(s) + " 255.255.255.0 net_gateway"
